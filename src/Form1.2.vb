@@ -170,7 +170,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closing
         ' The port is closed before the settings are written, and comerror is set so that no other
         ' code treats the port as usable.
         Try
@@ -469,7 +469,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub WormOnToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub WormOnToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WormOnToolStripMenuItem.Click
         If WormOnToolStripMenuItem.Checked = False Then
             WormOnToolStripMenuItem.Checked = True
         Else
@@ -477,7 +477,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub Timer3_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Timer3_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer3.Tick
         Dim MAPPEDname As String = "$Race$"
         Dim DefaultAccess As Integer = 2
         Dim DefaultInherit As Integer = -1
@@ -540,7 +540,7 @@ Partial Public Class Form1
             Exit Sub
         End If
     End Sub
-    Private Sub Timer4_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Timer4_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer4.Tick
         Call nisse()
     End Sub
 

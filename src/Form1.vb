@@ -299,7 +299,7 @@ Partial Public Class Form1
         OLTEMPSEND = Chr(OLTEMP)
         WATEMPSEND = Chr(WATEMP)
 
-        If SIMBOXON = "ON" And SimboxInterfaceToolStripMenuItem.Checked = True Then
+        If SIMBOXON = "ON" And LannoroInterfaceToolStripMenuItem.Checked = True Then
             If comport.IsOpen = True Then
                 ' Both outputs share one port, so the baud rate is set before each write: 38400
                 ' for the box, 9600 for the light unit.
@@ -338,89 +338,89 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Turns off the cross-thread check on control access for the whole process.
         Control.CheckForIllegalCrossThreadCalls = False
         ' GetSetting reads from the current user's VB program settings. The port falls back to
         ' COM1 when nothing is stored.
-        COMSELE = GetSetting("Simbox", "Myini", "COMPORT", "COM1")
+        COMSELE = GetSetting("Lannoro", "Myini", "COMPORT", "COM1")
 
-        ComboBox1.Text = GetSetting("Simbox", "Myini", "COMPORT")
+        ComboBox1.Text = GetSetting("Lannoro", "Myini", "COMPORT")
 
-        Scaleadju = GetSetting("Simbox", "Myini", "SCALE", "100")
-        SpeScaleadju = GetSetting("Simbox", "Myini", "SCALE2", "100")
-        RPMSAVE = GetSetting("Simbox", "Myini", "MAXRPM")
+        Scaleadju = GetSetting("Lannoro", "Myini", "SCALE", "100")
+        SpeScaleadju = GetSetting("Lannoro", "Myini", "SCALE2", "100")
+        RPMSAVE = GetSetting("Lannoro", "Myini", "MAXRPM")
 
-        CheckBox1.CheckState = GetSetting("Simbox", "Myini", "SPLSHLED", "1")
-        CheckBox2.CheckState = GetSetting("Simbox", "Myini", "SPLPILED", "0")
+        CheckBox1.CheckState = GetSetting("Lannoro", "Myini", "SPLSHLED", "1")
+        CheckBox2.CheckState = GetSetting("Lannoro", "Myini", "SPLPILED", "0")
 
         TextBox3.Text = RPMSAVE
-        TextBox4.Text = GetSetting("Simbox", "Myini", "RPMSCALE", "11000")
-        TextBox5.Text = GetSetting("Simbox", "Myini", "MAXRPM2")
+        TextBox4.Text = GetSetting("Lannoro", "Myini", "RPMSCALE", "11000")
+        TextBox5.Text = GetSetting("Lannoro", "Myini", "MAXRPM2")
 
-        TextBox11.Text = GetSetting("Simbox", "Myini", "GEARRPM1", "200")
-        TextBox12.Text = GetSetting("Simbox", "Myini", "GEARRPM2", "100")
-        TextBox13.Text = GetSetting("Simbox", "Myini", "GEARRPM3", "000")
-        TextBox14.Text = GetSetting("Simbox", "Myini", "GEARRPM4", "-100")
-        TextBox15.Text = GetSetting("Simbox", "Myini", "GEARRPM5", "-200")
-        TextBox6.Text = GetSetting("Simbox", "Myini", "GEARRPM6", "-100")
+        TextBox11.Text = GetSetting("Lannoro", "Myini", "GEARRPM1", "200")
+        TextBox12.Text = GetSetting("Lannoro", "Myini", "GEARRPM2", "100")
+        TextBox13.Text = GetSetting("Lannoro", "Myini", "GEARRPM3", "000")
+        TextBox14.Text = GetSetting("Lannoro", "Myini", "GEARRPM4", "-100")
+        TextBox15.Text = GetSetting("Lannoro", "Myini", "GEARRPM5", "-200")
+        TextBox6.Text = GetSetting("Lannoro", "Myini", "GEARRPM6", "-100")
 
 
         TextBox1.Text = Scaleadju
         TextBox2.Text = SpeScaleadju
 
         ' Stored text such as "TRUE" is converted to Boolean when it is assigned.
-        RadioButton1.Checked = GetSetting("Simbox", "Myini", "button1", "TRUE")
-        RadioButton2.Checked = GetSetting("Simbox", "Myini", "button2", "FALSE")
+        RadioButton1.Checked = GetSetting("Lannoro", "Myini", "button1", "TRUE")
+        RadioButton2.Checked = GetSetting("Lannoro", "Myini", "button2", "FALSE")
 
-        CheckBox1.CheckState = GetSetting("Simbox", "Myini", "SPEDLIMRED", "0")
-        CheckBox2.CheckState = GetSetting("Simbox", "Myini", "SPEDLIMBLU", "0")
-        CheckBox3.CheckState = GetSetting("Simbox", "Myini", "SPEDLIMYEL", "1")
-        CheckBox6.CheckState = GetSetting("Simbox", "Myini", "PITRED", "0")
-        CheckBox5.CheckState = GetSetting("Simbox", "Myini", "PITBLU", "1")
-        CheckBox4.CheckState = GetSetting("Simbox", "Myini", "PITYEL", "0")
-        CheckBox9.CheckState = GetSetting("Simbox", "Myini", "SH1RED", "1")
-        CheckBox8.CheckState = GetSetting("Simbox", "Myini", "SH1BLU", "0")
-        CheckBox7.CheckState = GetSetting("Simbox", "Myini", "SH1YEL", "0")
-        CheckBox12.CheckState = GetSetting("Simbox", "Myini", "SH2RED", "0")
-        CheckBox11.CheckState = GetSetting("Simbox", "Myini", "SH2BLU", "0")
-        CheckBox10.CheckState = GetSetting("Simbox", "Myini", "SH2YEL", "0")
-        CheckBox12.CheckState = GetSetting("Simbox", "Myini", "SH2RED", "0")
-        CheckBox11.CheckState = GetSetting("Simbox", "Myini", "SH2BLU", "0")
-        CheckBox10.CheckState = GetSetting("Simbox", "Myini", "SH2YEL", "0")
-        CheckBox15.CheckState = GetSetting("Simbox", "Myini", "IGNRED", "0")
-        CheckBox14.CheckState = GetSetting("Simbox", "Myini", "IGNBLU", "0")
-        CheckBox13.CheckState = GetSetting("Simbox", "Myini", "IGNYEL", "0")
+        CheckBox1.CheckState = GetSetting("Lannoro", "Myini", "SPEDLIMRED", "0")
+        CheckBox2.CheckState = GetSetting("Lannoro", "Myini", "SPEDLIMBLU", "0")
+        CheckBox3.CheckState = GetSetting("Lannoro", "Myini", "SPEDLIMYEL", "1")
+        CheckBox6.CheckState = GetSetting("Lannoro", "Myini", "PITRED", "0")
+        CheckBox5.CheckState = GetSetting("Lannoro", "Myini", "PITBLU", "1")
+        CheckBox4.CheckState = GetSetting("Lannoro", "Myini", "PITYEL", "0")
+        CheckBox9.CheckState = GetSetting("Lannoro", "Myini", "SH1RED", "1")
+        CheckBox8.CheckState = GetSetting("Lannoro", "Myini", "SH1BLU", "0")
+        CheckBox7.CheckState = GetSetting("Lannoro", "Myini", "SH1YEL", "0")
+        CheckBox12.CheckState = GetSetting("Lannoro", "Myini", "SH2RED", "0")
+        CheckBox11.CheckState = GetSetting("Lannoro", "Myini", "SH2BLU", "0")
+        CheckBox10.CheckState = GetSetting("Lannoro", "Myini", "SH2YEL", "0")
+        CheckBox12.CheckState = GetSetting("Lannoro", "Myini", "SH2RED", "0")
+        CheckBox11.CheckState = GetSetting("Lannoro", "Myini", "SH2BLU", "0")
+        CheckBox10.CheckState = GetSetting("Lannoro", "Myini", "SH2YEL", "0")
+        CheckBox15.CheckState = GetSetting("Lannoro", "Myini", "IGNRED", "0")
+        CheckBox14.CheckState = GetSetting("Lannoro", "Myini", "IGNBLU", "0")
+        CheckBox13.CheckState = GetSetting("Lannoro", "Myini", "IGNYEL", "0")
 
-        CheckBox18.CheckState = GetSetting("Simbox", "Myini", "SPEDLIMEXLED", "0")
-        CheckBox17.CheckState = GetSetting("Simbox", "Myini", "PITEXLED", "0")
-        CheckBox16.CheckState = GetSetting("Simbox", "Myini", "IGNEXLED", "0")
-        CheckBox19.CheckState = GetSetting("Simbox", "Myini", "SH1EXLED", "0")
-        CheckBox20.CheckState = GetSetting("Simbox", "Myini", "SH2EXLED", "0")
+        CheckBox18.CheckState = GetSetting("Lannoro", "Myini", "SPEDLIMEXLED", "0")
+        CheckBox17.CheckState = GetSetting("Lannoro", "Myini", "PITEXLED", "0")
+        CheckBox16.CheckState = GetSetting("Lannoro", "Myini", "IGNEXLED", "0")
+        CheckBox19.CheckState = GetSetting("Lannoro", "Myini", "SH1EXLED", "0")
+        CheckBox20.CheckState = GetSetting("Lannoro", "Myini", "SH2EXLED", "0")
 
-        CheckBox24.CheckState = GetSetting("Simbox", "Myini", "FUELRED", "0")
-        CheckBox23.CheckState = GetSetting("Simbox", "Myini", "FUELBLU", "0")
-        CheckBox22.CheckState = GetSetting("Simbox", "Myini", "FUELYEL", "0")
-        CheckBox21.CheckState = GetSetting("Simbox", "Myini", "FUELEXLED", "0")
-        CheckBox28.CheckState = GetSetting("Simbox", "Myini", "TEMPRED", "0")
-        CheckBox27.CheckState = GetSetting("Simbox", "Myini", "TEMPBLU", "0")
-        CheckBox26.CheckState = GetSetting("Simbox", "Myini", "TEMPYEL", "0")
-        CheckBox25.CheckState = GetSetting("Simbox", "Myini", "TEMPEXLED", "0")
-        CheckBox32.CheckState = GetSetting("Simbox", "Myini", "TEMPORED", "0")
-        CheckBox31.CheckState = GetSetting("Simbox", "Myini", "TEMPOBLU", "0")
-        CheckBox30.CheckState = GetSetting("Simbox", "Myini", "TEMPOYEL", "0")
-        CheckBox29.CheckState = GetSetting("Simbox", "Myini", "TEMPOEXLED", "0")
-        WormOnToolStripMenuItem.Checked = GetSetting("Simbox", "Myini", "WORMON", "True")
+        CheckBox24.CheckState = GetSetting("Lannoro", "Myini", "FUELRED", "0")
+        CheckBox23.CheckState = GetSetting("Lannoro", "Myini", "FUELBLU", "0")
+        CheckBox22.CheckState = GetSetting("Lannoro", "Myini", "FUELYEL", "0")
+        CheckBox21.CheckState = GetSetting("Lannoro", "Myini", "FUELEXLED", "0")
+        CheckBox28.CheckState = GetSetting("Lannoro", "Myini", "TEMPRED", "0")
+        CheckBox27.CheckState = GetSetting("Lannoro", "Myini", "TEMPBLU", "0")
+        CheckBox26.CheckState = GetSetting("Lannoro", "Myini", "TEMPYEL", "0")
+        CheckBox25.CheckState = GetSetting("Lannoro", "Myini", "TEMPEXLED", "0")
+        CheckBox32.CheckState = GetSetting("Lannoro", "Myini", "TEMPORED", "0")
+        CheckBox31.CheckState = GetSetting("Lannoro", "Myini", "TEMPOBLU", "0")
+        CheckBox30.CheckState = GetSetting("Lannoro", "Myini", "TEMPOYEL", "0")
+        CheckBox29.CheckState = GetSetting("Lannoro", "Myini", "TEMPOEXLED", "0")
+        WormOnToolStripMenuItem.Checked = GetSetting("Lannoro", "Myini", "WORMON", "True")
 
-        TextBox16.Text = GetSetting("Simbox", "Myini", "LOWFUEL", "10")
-        TextBox17.Text = GetSetting("Simbox", "Myini", "WMAXTEMP", "101")
-        TextBox18.Text = GetSetting("Simbox", "Myini", "OMAXTEMP", "101")
-        TextBox19.Text = GetSetting("Simbox", "Myini", "NGEARSIGN", "8")
-        TextBox20.Text = GetSetting("Simbox", "Myini", "RGEARSIGN", "24")
+        TextBox16.Text = GetSetting("Lannoro", "Myini", "LOWFUEL", "10")
+        TextBox17.Text = GetSetting("Lannoro", "Myini", "WMAXTEMP", "101")
+        TextBox18.Text = GetSetting("Lannoro", "Myini", "OMAXTEMP", "101")
+        TextBox19.Text = GetSetting("Lannoro", "Myini", "NGEARSIGN", "8")
+        TextBox20.Text = GetSetting("Lannoro", "Myini", "RGEARSIGN", "24")
 
-        SimlightInterfaceToolStripMenuItem.Checked = GetSetting("Simbox", "Myini", "SIMLIGHT", "FALSE")
-        SimboxInterfaceToolStripMenuItem.Checked = GetSetting("Simbox", "Myini", "SIMBOX", "FALSE")
-        SimboxLCDInterfaceToolStripMenuItem.Checked = GetSetting("Simbox", "Myini", "SIMBOXLCD", "FALSE")
+        SimlightInterfaceToolStripMenuItem.Checked = GetSetting("Lannoro", "Myini", "SIMLIGHT", "FALSE")
+        LannoroInterfaceToolStripMenuItem.Checked = GetSetting("Lannoro", "Myini", "LANNORO", "FALSE")
+        LannoroLCDInterfaceToolStripMenuItem.Checked = GetSetting("Lannoro", "Myini", "SIMBOXLCD", "FALSE")
 
         Me.Text() = "SIMBOX Race 07 Connect Bye T.Lantelix Ver:D"
 
