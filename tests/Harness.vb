@@ -2,14 +2,18 @@ Imports System.Threading
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-' Drives the real window the way the program runs it, and the stand-ins of stubs/bin.
-Module Harness
+' Drives the real window the way the program runs it, and the stand-ins of stubs/bin. Each test
+' starts clean of settings and ends with its windows closed and its stand-ins ended.
+Public Class Scenario
+    Implements IDisposable
+
     ' Titles of the message boxes that opened, each read and closed as it came.
-    Public Boxes As New List(Of String)
+    Protected Boxes As New List(Of String)
     Private WithEvents Closer As Windows.Forms.Timer
+    Private ReadOnly started As New List(Of Process)
 
     ' Clears the saved settings, then saves the given ones: key, value, key, value...
-    Sub Settings(ParamArray pairs() As String)
+    Protected Sub Settings(ParamArray pairs() As String)
         Try
             DeleteSetting("Lannoro")
         Catch ex As ArgumentException
@@ -19,23 +23,52 @@ Module Harness
         Next
     End Sub
 
-    ' Opens the window as the program does and lets it run for a moment.
-    Function Open() As Form1
-        Boxes.Clear()
+    ' Opens the window as the program does and lets it run until its first poll of the game.
+    Protected Function Open() As Form1
         Closer = New Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
         Dim form As New Form1
         form.Show()
-        Pump(300)
+        Pump(1300)
         Return form
     End Function
 
     ' Runs the window's messages and timers for the given time.
-    Sub Pump(milliseconds As Integer)
+    Protected Sub Pump(milliseconds As Integer)
         Dim until = Date.Now.AddMilliseconds(milliseconds)
         Do While Date.Now < until
             Application.DoEvents()
             Thread.Sleep(10)
         Loop
+    End Sub
+
+    ' Starts a stand-in from stubs/bin; the runner works in the folder of this build.
+    Protected Function Start(name As String, Optional input As Boolean = False, Optional output As Boolean = False) As Process
+        Dim stand = Process.Start(New ProcessStartInfo(IO.Path.GetFullPath("../../../../stubs/bin/" & name)) With {
+            .UseShellExecute = False, .RedirectStandardInput = input, .RedirectStandardOutput = output})
+        started.Add(stand)
+        Return stand
+    End Function
+
+    ' Starts the game stand-in and gives it the lines "name value".
+    Protected Function Game(ParamArray lines() As String) As Process
+        Dim race = Start("Race_Steam", input:=True)
+        Send(race, lines)
+        Return race
+    End Function
+
+    ' Types lines into the game stand-in, then lets the window poll it a few times.
+    Protected Sub Send(race As Process, ParamArray lines() As String)
+        For Each line In lines
+            race.StandardInput.WriteLine(line)
+        Next
+        race.StandardInput.Flush()
+        Pump(400)
+    End Sub
+
+    ' Ends a stand-in as a user does, so that it cleans up.
+    Protected Sub Quit(stand As Process)
+        Process.Start("kill", stand.Id.ToString()).WaitForExit()
+        stand.WaitForExit()
     End Sub
 
     Private Sub CloseBoxes(sender As Object, e As EventArgs) Handles Closer.Tick
@@ -46,4 +79,14 @@ Module Harness
             End If
         Next
     End Sub
-End Module
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each form As Form In Application.OpenForms.Cast(Of Form).ToList()
+            form.Close()
+        Next
+        Closer?.Dispose()
+        For Each stand In started.Where(Function(p) Not p.HasExited)
+            Quit(stand)
+        Next
+    End Sub
+End Class

@@ -1,4 +1,6 @@
 Public Class StartTests
+    Inherits Scenario
+
     <Fact>
     Sub J1_StartFillsBoxesPortsTitleAndLabels()
         Settings("GEARRPM1", "250", "SH1RED", "0")
@@ -10,7 +12,6 @@ Public Class StartTests
         Assert.Equal("SIMBOX Race 07 Connect Bye T.Lantelix Ver:D", form.Text)
         Assert.Equal("0", form.Label1.Text)
         Assert.Equal("N/A", form.Label40.Text)
-        form.Close()
     End Sub
 
     <Fact>
@@ -34,7 +35,6 @@ Public Class StartTests
         Assert.True(form.RadioButton2.Checked)
         Assert.False(form.RadioButton1.Checked)
         Assert.False(form.WormOnToolStripMenuItem.Checked)
-        form.Close()
     End Sub
 
     <Fact>
@@ -61,7 +61,6 @@ Public Class StartTests
         form = Open()
         Assert.True(form.LannoroInterfaceToolStripMenuItem.Checked)
         Assert.True(form.Panel1.Visible)
-        form.Close()
     End Sub
 
     <Fact>
@@ -72,7 +71,6 @@ Public Class StartTests
         Assert.True(form.WormOnToolStripMenuItem.Checked)
         form.WormOnToolStripMenuItem.PerformClick()
         Assert.False(form.WormOnToolStripMenuItem.Checked)
-        form.Close()
     End Sub
 
     <Fact>
@@ -88,6 +86,5 @@ Public Class StartTests
             Assert.False(form.Timer4.Enabled)
             Assert.Equal(0, LIGHTS And 7)
         Next
-        form.Close()
     End Sub
 End Class
