@@ -11,6 +11,9 @@ Public Class Scenario
     Protected Boxes As New List(Of String)
     Private WithEvents Closer As Windows.Forms.Timer
     Private ReadOnly started As New List(Of Process)
+    ' What the device stand-in printed: its pseudo-terminal, then what it received.
+    Protected Received As New Concurrent.ConcurrentQueue(Of String)
+    Private mounted As Boolean
 
     ' Clears the saved settings, then saves the given ones: key, value, key, value...
     Protected Sub Settings(ParamArray pairs() As String)
@@ -23,8 +26,12 @@ Public Class Scenario
         Next
     End Sub
 
-    ' Opens the window as the program does and lets it run until its first poll of the game.
+    ' Opens the window as the program does at its start, and lets it run until its first poll
+    ' of the game.
     Protected Function Open() As Form1
+        comerror = False
+        TIMERCOUNT = 0
+        Boxes.Clear()
         Closer = New Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
         Dim form As New Form1
         form.Show()
@@ -65,9 +72,36 @@ Public Class Scenario
         Pump(400)
     End Sub
 
+    ' Starts the device stand-in and binds its pseudo-terminal over /dev/ttyS0, the one port.
+    Protected Function Box() As Process
+        Received = New Concurrent.ConcurrentQueue(Of String)
+        Dim device = Start("lightbox", output:=True)
+        Dim record = Received
+        AddHandler device.OutputDataReceived, Sub(sender, e) If e.Data IsNot Nothing Then record.Enqueue(e.Data)
+        device.BeginOutputReadLine()
+        Dim pty As String = Nothing
+        Do Until Received.TryDequeue(pty)
+            Pump(10)
+        Loop
+        Run("mount", $"--bind {pty} /dev/ttyS0")
+        mounted = True
+        Return device
+    End Function
+
+    ' Ends the device stand-in and leaves /dev/null at /dev/ttyS0.
+    Protected Sub Unplug(device As Process)
+        Quit(device)
+        Run("umount", "/dev/ttyS0")
+        mounted = False
+    End Sub
+
+    Protected Sub Run(command As String, arguments As String)
+        Process.Start(command, arguments).WaitForExit()
+    End Sub
+
     ' Ends a stand-in as a user does, so that it cleans up.
     Protected Sub Quit(stand As Process)
-        Process.Start("kill", stand.Id.ToString()).WaitForExit()
+        Run("kill", stand.Id.ToString())
         stand.WaitForExit()
     End Sub
 
@@ -85,6 +119,7 @@ Public Class Scenario
             form.Close()
         Next
         Closer?.Dispose()
+        If mounted Then Run("umount", "/dev/ttyS0")
         For Each stand In started.Where(Function(p) Not p.HasExited)
             Quit(stand)
         Next
