@@ -1,8 +1,6 @@
 /* Stand-in for Windows' kernel32 on Linux: the five calls that Timer3_Tick makes, built to
  * libkernel32.so, which Mono loads for Declare ... Lib "kernel32". Named shared memory is POSIX
- * shared memory (/dev/shm/NAME), and another process's memory is read from /proc/PID/mem.
- * Views are mapped below 2 GB, as in the 32-bit process the program was written for, so that
- * their address fits the Integer that Timer3_Tick keeps it in. */
+ * shared memory (/dev/shm/NAME), and another process's memory is read from /proc/PID/mem. */
 #define _GNU_SOURCE
 #include <fcntl.h>
 #include <signal.h>
@@ -51,7 +49,7 @@ void *MapViewOfFile(int handle, int access, int offsethigh, int offsetlow, int s
             return NULL;
         size = st.st_size;
     }
-    void *view = mmap(NULL, size, PROT_READ | PROT_WRITE, MAP_SHARED | MAP_32BIT, handle,
+    void *view = mmap(NULL, size, PROT_READ | PROT_WRITE, MAP_SHARED, handle,
                       ((off_t)offsethigh << 32) | (unsigned)offsetlow);
     if (view == MAP_FAILED)
         return NULL;
