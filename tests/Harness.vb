@@ -32,7 +32,7 @@ Public Class Scenario
         comerror = False
         TIMERCOUNT = 0
         Boxes.Clear()
-        Closer = New Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
+        If Closer Is Nothing Then Closer = New Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
         Dim form As New Form1
         form.Show()
         Pump(1300)
