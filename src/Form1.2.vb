@@ -120,11 +120,12 @@ Partial Public Class Form1
             If comerror <> True Then
                 comport.Write("A0100000000000Q")
                 Timecom = 0
+                Dim waited As Stopwatch = Stopwatch.StartNew()
                 Do
                     Timecom = Timecom + 1
                     Dim DUMMY As String
                     DUMMY = Timecom
-                Loop While Timecom < 542000    'wait 1 sec
+                Loop While waited.ElapsedMilliseconds < 1000    'wait 1 sec
                 returndata = comport.ReadExisting
                 If returndata = "A0100000000000Q" Then
                     Label17.Text = "LANNORO 2 On Line."
@@ -304,10 +305,11 @@ Partial Public Class Form1
                     ' comparison below.
                     returndata = comport.ReadExisting
                     comport.Write("A0100000000000Q")
+                    Dim waited As Stopwatch = Stopwatch.StartNew()
                     Do
                         Timecom = Timecom + 1
                         DUMMY = Timecom
-                    Loop While Timecom < 542000    'wait 1 sec
+                    Loop While waited.ElapsedMilliseconds < 1000    'wait 1 sec
                     returndata = comport.ReadExisting
                     ' The box must echo the probe string back exactly; a partial or extra reply
                     ' counts as a failed port.

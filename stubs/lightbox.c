@@ -1,8 +1,8 @@
 /* Stand-in for the device on the serial line: the light and gauge box, or the Simlight unit.
  * It opens a pseudo-terminal and prints the path of its other end on its first line. It answers
- * the box's probe "A0100000000000Q" with the same 15 characters, and prints every other chunk
- * that it receives on a line of its own, after the line's baud rate, with unprintable bytes
- * escaped as \xNN, until it is ended. */
+ * the box's probe "A0100000000000Q" with the same 15 characters, after the milliseconds given as
+ * its argument (none by default), and prints every other chunk that it receives on a line of
+ * its own, after the line's baud rate, with unprintable bytes escaped as \xNN, until it is ended. */
 #define _GNU_SOURCE
 #include <fcntl.h>
 #include <stdio.h>
@@ -17,8 +17,9 @@ static const struct { speed_t code; int baud; } bauds[] = {
     {B1200, 1200}, {B2400, 2400}, {B4800, 4800}, {B9600, 9600},
     {B19200, 19200}, {B38400, 38400}, {B57600, 57600}, {B115200, 115200}};
 
-int main(void)
+int main(int argc, char **argv)
 {
+    int answer = argc > 1 ? atoi(argv[1]) : 0;
     int master = posix_openpt(O_RDWR | O_NOCTTY);
     if (master < 0 || grantpt(master) < 0 || unlockpt(master) < 0) {
         perror("posix_openpt");
@@ -36,6 +37,7 @@ int main(void)
     ssize_t n;
     while ((n = read(master, chunk, sizeof chunk)) > 0) {
         if (n == strlen(PROBE) && memcmp(chunk, PROBE, n) == 0) {
+            usleep(answer * 1000);
             write(master, chunk, n);
             continue;
         }

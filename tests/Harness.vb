@@ -49,8 +49,8 @@ Public Class Scenario
     End Sub
 
     ' Starts a stand-in from stubs/bin; the runner works in the folder of this build.
-    Protected Function Start(name As String, Optional input As Boolean = False, Optional output As Boolean = False) As Process
-        Dim stand = Process.Start(New ProcessStartInfo(IO.Path.GetFullPath("../../../../stubs/bin/" & name)) With {
+    Protected Function Start(name As String, Optional input As Boolean = False, Optional output As Boolean = False, Optional arguments As String = "") As Process
+        Dim stand = Process.Start(New ProcessStartInfo(IO.Path.GetFullPath("../../../../stubs/bin/" & name), arguments) With {
             .UseShellExecute = False, .RedirectStandardInput = input, .RedirectStandardOutput = output})
         started.Add(stand)
         Return stand
@@ -72,10 +72,11 @@ Public Class Scenario
         Pump(400)
     End Sub
 
-    ' Starts the device stand-in and binds its pseudo-terminal over /dev/ttyS0, the one port.
-    Protected Function Box() As Process
+    ' Starts the device stand-in, which answers the probe after the given milliseconds, and binds
+    ' its pseudo-terminal over /dev/ttyS0, the one port.
+    Protected Function Box(Optional answer As Integer = 0) As Process
         Received = New Concurrent.ConcurrentQueue(Of String)
-        Dim device = Start("lightbox", output:=True)
+        Dim device = Start("lightbox", output:=True, arguments:=CStr(answer))
         Dim record = Received
         AddHandler device.OutputDataReceived, Sub(sender, e) If e.Data IsNot Nothing Then record.Enqueue(e.Data)
         device.BeginOutputReadLine()

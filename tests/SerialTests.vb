@@ -7,19 +7,24 @@ Public Class SerialTests
     <Fact>
     Sub J8_BoxModeFindsTheBoxOnTheSavedPortAndSendsFrames()
         Settings(dark.Concat({"LANNORO", "True", "WORMON", "True", "NGEARSIGN", "78", "RGEARSIGN", "82"}).ToArray())
-        Box()
+        Dim device = Box()
         Dim engine = 800, metres = 50, gear = 3, water = 95, oil = 105
         Game($"slotstarted6 {engine}", "slotstarted7 900", $"slotstarted14 {metres}", $"slotstarted22 {gear}", $"slotstarted11 {water}", $"slotstarted12 {oil}")
         Dim form = Open()
         Assert.Equal({"LANNORO 2 On Line.", "YES"}, {form.Label17.Text, form.Label15.Text})
         Assert.Contains($"38400 A{ChrW(64)}{gear + 1}{engine * 10 \ 100:000}{metres * 36 \ 30:000}RN{ChrW(water)}{ChrW(oil)}0Q", Received)
         Assert.Empty(Boxes)
+        ' A box that takes a moment to answer is found there as well.
+        form.Close()
+        Unplug(device)
+        Box(200)
+        Assert.Equal("LANNORO 2 On Line.", Open().Label17.Text)
     End Sub
 
     <Fact>
     Sub J9_PortSearchFindsTheBoxOrSaysNoneWasFound()
         Settings("LANNORO", "True", "COMPORT", "/dev/ttyS9")
-        Dim device = Box()
+        Dim device = Box(200)
         Dim form = Open()
         Assert.Equal("LANNORO Online", form.Label17.Text)
         Assert.Equal("/dev/ttyS0", COMSELE)
