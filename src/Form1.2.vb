@@ -38,7 +38,7 @@ Partial Public Class Form1
             comerror = False
             comport.BaudRate = 9600
             Try
-                comport.Open()
+                If Not comport.IsOpen Then comport.Open()
                 If comport.IsOpen Then
                     comport.ReadTimeout = 1000
                 Else
@@ -96,7 +96,7 @@ Partial Public Class Form1
             comport.BaudRate = 19200
 
             Try
-                comport.Open()
+                If Not comport.IsOpen Then comport.Open()
                 If comport.IsOpen Then
                     comport.ReadTimeout = 1000
                 Else
@@ -115,7 +115,7 @@ Partial Public Class Form1
                 comerror = True
             End Try
 
-            ' The probe runs only when the port opened; any open failure or wrong echo falls
+            ' The probe runs only when the port is open; any open failure or wrong echo falls
             ' through to the full port scan below.
             If comerror <> True Then
                 comport.Write("A0100000000000Q")

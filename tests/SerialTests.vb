@@ -57,6 +57,12 @@ Public Class SerialTests
         Pump(300)
         Assert.Contains($"9600 A{ChrW(3 + 64)}Q", Received)
         Assert.Equal({False, False}, {form.comport.RtsEnable, form.comport.DtrEnable})
+        ' Switching to the box and back keeps the open port: the probe goes out on it, and no fault.
+        form.LannoroInterfaceToolStripMenuItem.PerformClick()
+        Assert.Equal("LANNORO 2 On Line.", form.Label17.Text)
+        form.SimlightInterfaceToolStripMenuItem.PerformClick()
+        Pump(300)
+        Assert.Empty(Boxes)
         form.Close()
         SaveSetting("Lannoro", "Myini", "COMPORT", "/dev/ttyS9")
         Open()
