@@ -495,6 +495,7 @@ Partial Public Class Form1
             ' The view is unmapped straight after the copy, so every field read below comes from
             ' the snapshot in temporary and not from live memory.
             UnmapViewOfFile(inputmmf)
+            CloseHandle(Globaladress)
 
             If temporary.slotstarted35 >= 0 Then
                 RPM = temporary.slotstarted6
@@ -529,6 +530,7 @@ Partial Public Class Form1
                 slot = slot * 33672
                 ReadProcessMemory(processHandle, 10587588 + slot, PIT, 4, 0)
                 ReadProcessMemory(processHandle, 10574752 + slot, PITSLIM, 4, 0)
+                CloseHandle(processHandle)
 
                 Call nisse()
             Else

@@ -1,44 +1,25 @@
-/* Stand-in for Windows' kernel32 on Linux: the five calls that Timer3_Tick makes, built to
+/* Stand-in for Windows' kernel32 on Linux: the six calls that Timer3_Tick makes, built to
  * libkernel32.so, which Mono loads for Declare ... Lib "kernel32". Named shared memory is POSIX
  * shared memory (/dev/shm/NAME), and another process's memory is read from /proc/PID/mem. */
 #define _GNU_SOURCE
 #include <fcntl.h>
-#include <signal.h>
 #include <stdint.h>
 #include <stdio.h>
-#include <string.h>
 #include <sys/mman.h>
 #include <sys/stat.h>
 #include <unistd.h>
 
 #define MAX 16
-static char names[MAX][64];
-static int fds[MAX];
 static void *views[MAX];
 static size_t sizes[MAX];
 
-/* The program opens the mapping on every tick and never closes it: each name keeps one
- * descriptor, pointed at the newest object of that name. */
+/* A handle is a file descriptor, which CloseHandle closes. */
 int OpenFileMappingA(int access, int inherit, const char *name)
 {
     char path[80];
     snprintf(path, sizeof path, "/%s", name);
     int fd = shm_open(path, O_RDWR, 0);
-    if (fd < 0)
-        return 0;
-    for (int i = 0; i < MAX; i++) {
-        if (fds[i] && strcmp(names[i], name) == 0) {
-            dup2(fd, fds[i]);
-            close(fd);
-            return fds[i];
-        }
-        if (!fds[i]) {
-            snprintf(names[i], sizeof names[i], "%s", name);
-            return fds[i] = fd;
-        }
-    }
-    close(fd);
-    return 0;
+    return fd < 0 ? 0 : fd;
 }
 
 void *MapViewOfFile(int handle, int access, int offsethigh, int offsetlow, int size)
@@ -72,22 +53,23 @@ int UnmapViewOfFile(void *view)
     return 0;
 }
 
-/* The handle of a process is its id. */
 intptr_t OpenProcess(int access, int inherit, int pid)
 {
-    return pid > 0 && kill(pid, 0) == 0 ? pid : 0;
+    char path[40];
+    snprintf(path, sizeof path, "/proc/%d/mem", pid);
+    int fd = open(path, O_RDONLY);
+    return fd < 0 ? 0 : fd;
 }
 
 int ReadProcessMemory(intptr_t process, int address, void *buffer, int size, int *read)
 {
-    char path[40];
-    snprintf(path, sizeof path, "/proc/%d/mem", (int)process);
-    int fd = open(path, O_RDONLY);
-    if (fd < 0)
-        return 0;
-    ssize_t n = pread(fd, buffer, size, (unsigned)address);
-    close(fd);
+    ssize_t n = pread((int)process, buffer, size, (unsigned)address);
     if (read)
         *read = n < 0 ? 0 : n;
     return n == size;
+}
+
+int CloseHandle(intptr_t handle)
+{
+    return close((int)handle) == 0;
 }

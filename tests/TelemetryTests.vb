@@ -25,6 +25,10 @@ Public Class TelemetryTests
         Assert.Equal("Race 07 OnLine", form.Label32.Text)
         Assert.Equal(120, form.Timer3.Interval)
         Assert.Equal({"Pits", " ON", " ON"}, {form.Label5.Text, form.Label11.Text, form.Label37.Text})
+        ' Each poll closes the handles that it opens.
+        Dim descriptors = IO.Directory.GetFiles("/proc/self/fd").Length
+        Pump(1000)
+        Assert.Equal(descriptors, IO.Directory.GetFiles("/proc/self/fd").Length)
         Send(race, "pit 0", "limiter 0", "ign 0")
         Assert.Equal({"-", "OFF", "OFF"}, {form.Label5.Text, form.Label11.Text, form.Label37.Text})
         Send(race, "slotstarted35 -1")
