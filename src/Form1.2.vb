@@ -94,6 +94,7 @@ Partial Public Class Form1
             comport.StopBits = StopBits.One
             comport.Handshake = Handshake.None
             comport.BaudRate = 19200
+            comerror = False
 
             Try
                 If Not comport.IsOpen Then comport.Open()
@@ -258,6 +259,7 @@ Partial Public Class Form1
 
     Private Sub Findcom()
         Dim port As String
+        ListBox1.Items.Clear()
         For Each port In My.Computer.Ports.SerialPortNames
             ListBox1.Items.Add(port)
 
