@@ -403,11 +403,11 @@ Partial Public Class Form1
             WormOnToolStripMenuItem.Checked = False
         Else
             ' Timer4 is shared by all three LED buttons, so switching any one off stops it for
-            ' all, and nisse is then called once to refresh the state.
+            ' all, and UpdateOutputs is then called once to refresh the state.
             Timer4.Enabled = False
             led1on = False
             Button2.BackColor = SystemColors.Control
-            Call nisse()
+            Call UpdateOutputs()
         End If
     End Sub
 
@@ -421,7 +421,7 @@ Partial Public Class Form1
             Timer4.Enabled = False
             led2on = False
             Button3.BackColor = SystemColors.Control
-            Call nisse()
+            Call UpdateOutputs()
         End If
 
     End Sub
@@ -436,7 +436,7 @@ Partial Public Class Form1
             Timer4.Enabled = False
             led3on = False
             Button4.BackColor = SystemColors.Control
-            Call nisse()
+            Call UpdateOutputs()
         End If
 
     End Sub
@@ -517,7 +517,7 @@ Partial Public Class Form1
                 If myProcesses.Length = 0 Then
                     Exit Sub
                 End If
-                ' If the process is missing or cannot be opened, the tick ends before nisse is
+                ' If the process is missing or cannot be opened, the tick ends before UpdateOutputs is
                 ' called, so the lights are not refreshed even though the shared-memory values
                 ' above were updated.
                 processHandle = OpenProcess(PROCESS_ALL_ACCESS, False, myProcesses(0).Id)
@@ -534,7 +534,7 @@ Partial Public Class Form1
                 ReadProcessMemory(processHandle, 10574752 + slot, PITSLIM, 4, 0)
                 CloseHandle(processHandle)
 
-                Call nisse()
+                Call UpdateOutputs()
             Else
                 Timer3.Interval = 2000
                 Label32.Text = "Race 07 OffLine"
@@ -547,7 +547,7 @@ Partial Public Class Form1
         End If
     End Sub
     Private Sub Timer4_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer4.Tick
-        Call nisse()
+        Call UpdateOutputs()
     End Sub
 
 End Class

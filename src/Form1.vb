@@ -1,7 +1,7 @@
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub nisse()
+    Private Sub UpdateOutputs()
         Dim shiftlights1 As Boolean
         Dim shiftlights2 As Boolean
         Dim shiftledx As Boolean
@@ -429,7 +429,7 @@ Partial Public Class Form1
         Next port
 
 
-        ' The port only gets its name here. Writes in nisse happen only while it is open.
+        ' The port only gets its name here. Writes in UpdateOutputs happen only while it is open.
         comport.PortName = COMSELE
 
         Label25.Text = "N/A"
@@ -440,6 +440,6 @@ Partial Public Class Form1
         Panel2.Visible = True
         Call firsttime()
         ' Runs one update straight away so labels are filled before any timer fires.
-        Call nisse()
+        Call UpdateOutputs()
     End Sub
 End Class

@@ -1,5 +1,5 @@
 Module Module1
-    ' Values read from the game and worked on by nisse.
+    ' Values read from the game and worked on by UpdateOutputs.
     Public SPEED As Single
     Public RPM As Single
     Public MAXRPM As Single
