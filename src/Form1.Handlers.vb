@@ -492,7 +492,6 @@ Partial Public Class Form1
         ' being offline.
         If Globaladress <> 0 Then
             inputmmf = MapViewOfFile(Globaladress, &H2, 0, 0, 0)
-            gloabaladress = CInt(inputmmf)
             temporary = Marshal.PtrToStructure(inputmmf, GetType(SLOTSTRUCT))
             ' The view is unmapped straight after the copy, so every field read below comes from
             ' the snapshot in temporary and not from live memory.

@@ -64,7 +64,6 @@ Module Module1
 
     ' Handles to the game's shared memory and process.
     Public Globaladress As Integer
-    Public gloabaladress As Integer
     Public inputmmf As IntPtr
     Public myProcesses As Process()
     Public processHandle As IntPtr
