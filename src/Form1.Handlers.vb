@@ -491,7 +491,7 @@ Partial Public Class Form1
         ' A zero handle means the named mapping does not exist yet, which is treated as the game
         ' being offline.
         If Globaladress <> 0 Then
-            inputmmf = MapViewOfFile(Globaladress, &H2, 0, 0, 0)
+            inputmmf = MapViewOfFile(Globaladress, DefaultAccess, 0, 0, 0)
             temporary = Marshal.PtrToStructure(inputmmf, GetType(SLOTSTRUCT))
             ' The view is unmapped straight after the copy, so every field read below comes from
             ' the snapshot in temporary and not from live memory.
