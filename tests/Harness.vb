@@ -26,11 +26,12 @@ Public Class Scenario
         Next
     End Sub
 
-    ' Opens the window as the program does at its start, and lets it run until its first poll
-    ' of the game.
+    ' Opens the window as the program does at its start, with the module's values as a new
+    ' process has them, and lets it run until its first poll of the game.
     Protected Function Open() As Form1
-        comerror = False
-        TIMERCOUNT = 0
+        For Each field In GetType(Module1).GetFields()
+            If Not field.IsLiteral Then field.SetValue(Nothing, Nothing)
+        Next
         Boxes.Clear()
         If Closer Is Nothing Then Closer = New Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
         Dim form As New Form1

@@ -5,7 +5,7 @@ Public Class SerialTests
     Private ReadOnly dark() As String = {"SH1RED", "0", "PITBLU", "0", "SPEDLIMYEL", "0", "COMPORT", "/dev/ttyS0"}
 
     <Fact>
-    Sub J8_BoxModeFindsTheBoxOnTheSavedPortAndSendsFrames()
+    Sub BoxModeFindsTheBoxOnTheSavedPortAndSendsFrames()
         Settings(dark.Concat({"LANNORO", "True", "WORMON", "True", "NGEARSIGN", "78", "RGEARSIGN", "82"}).ToArray())
         Dim device = Box()
         Dim engine = 800, metres = 50, gear = 3, water = 95, oil = 105
@@ -22,7 +22,7 @@ Public Class SerialTests
     End Sub
 
     <Fact>
-    Sub J9_PortSearchFindsTheBoxOrSaysNoneWasFound()
+    Sub PortSearchFindsTheBoxOrSaysNoneWasFound()
         Settings("LANNORO", "True", "COMPORT", "/dev/ttyS9")
         Dim device = Box(200)
         Dim form = Open()
@@ -43,7 +43,7 @@ Public Class SerialTests
     End Sub
 
     <Fact>
-    Sub J10_SimlightFrameAndLinesOrTheMessageForAMissingPort()
+    Sub SimlightFrameAndLinesOrTheMessageForAMissingPort()
         Settings(dark.Concat({"SIMLIGHT", "True", "PITBLU", "1", "IGNRED", "1", "WORMON", "False"}).ToArray())
         Box()
         Dim race = Game("pit 1")
@@ -71,7 +71,7 @@ Public Class SerialTests
     End Sub
 
     <Fact>
-    Sub J11_SimlightStartSequence()
+    Sub SimlightStartSequence()
         Settings(dark.Concat({"SIMLIGHT", "True", "WORMON", "True"}).ToArray())
         Box()
         Dim form = Open()
@@ -81,7 +81,7 @@ Public Class SerialTests
     End Sub
 
     <Fact>
-    Sub J14_ChoosingAPortOpensIt()
+    Sub ChoosingAPortOpensIt()
         Settings()
         Dim form = Open()
         form.ComboBox1.SelectedItem = "/dev/ttyS0"

@@ -2,7 +2,7 @@ Public Class StartTests
     Inherits Scenario
 
     <Fact>
-    Sub J1_StartFillsBoxesPortsTitleAndLabels()
+    Sub StartFillsBoxesPortsTitleAndLabels()
         Settings("GEARRPM1", "250", "SH1RED", "0")
         Dim form = Open()
         Assert.Equal("250", form.TextBox11.Text)
@@ -15,7 +15,7 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Sub J2_ClosingSavesEverySettingAndTheNextStartLoadsIt()
+    Sub ClosingSavesEverySettingAndTheNextStartLoadsIt()
         Settings()
         Dim form = Open()
         form.TextBox1.Text = "90"
@@ -38,7 +38,7 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Sub J12_InterfaceMenuSwitchesPanelsControlsAndSize()
+    Sub InterfaceMenuSwitchesPanelsControlsAndSize()
         Settings()
         Dim form = Open()
         form.SimlightInterfaceToolStripMenuItem.PerformClick()
@@ -64,7 +64,7 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Sub J13_WormItemSwitchesOnAndOff()
+    Sub WormItemSwitchesOnAndOff()
         Settings("WORMON", "False")
         Dim form = Open()
         form.WormOnToolStripMenuItem.PerformClick()
@@ -74,7 +74,7 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Sub J15_LedButtonLightsOneLedUntilPressedAgain()
+    Sub LedButtonLightsOneLedUntilPressedAgain()
         Settings("SH1RED", "0", "PITBLU", "0", "SPEDLIMYEL", "0")
         Dim form = Open()
         For Each test In {(form.Button2, 1), (form.Button3, 2), (form.Button4, 4)}

@@ -15,7 +15,7 @@ Public Class TelemetryTests
     End Function
 
     <Fact>
-    Sub J3_PollsTheGameOnlineAndOffline()
+    Sub PollsTheGameOnlineAndOffline()
         Settings()
         Dim form = Open()
         Assert.Equal("Race 07 OffLine", form.Label32.Text)
@@ -43,7 +43,7 @@ Public Class TelemetryTests
     End Sub
 
     <Fact>
-    Sub J4_DashboardShowsTheGamesValues()
+    Sub DashboardShowsTheGamesValues()
         Settings()
         Dim engine = 800, top = 900, metres = 50
         Dim race = Game($"slotstarted6 {engine}", $"slotstarted7 {top}", $"slotstarted14 {metres}", "slotstarted22 -1")
@@ -56,7 +56,7 @@ Public Class TelemetryTests
     End Sub
 
     <Fact>
-    Sub J5_FuelPerLapAverageAndResets()
+    Sub FuelPerLapAverageAndResets()
         Settings()
         Dim race = Game("slotstarted16 0", "slotstarted9 100")
         Dim form = Open()
@@ -79,7 +79,7 @@ Public Class TelemetryTests
     End Sub
 
     <Fact>
-    Sub J6_ShiftLightsPerGearAndStage()
+    Sub ShiftLightsPerGearAndStage()
         Settings("SH1RED", "0", "PITBLU", "0", "SPEDLIMYEL", "0", "WORMON", "False")
         Dim top = 900, offset = -300
         Dim race = Game($"slotstarted7 {top}", $"slotstarted6 {(top * 10 + offset - 180) \ 10 + 1}", "slotstarted22 1")
@@ -106,7 +106,7 @@ Public Class TelemetryTests
     End Sub
 
     <Fact>
-    Sub J6_PitsIgnitionWormAndFlashingWarnings()
+    Sub PitsIgnitionWormAndFlashingWarnings()
         Settings("SH1RED", "0", "PITBLU", "0", "SPEDLIMYEL", "0", "WORMON", "True")
         Dim race = Game("pit 1", "ign 1", "slotstarted9 50", "slotstarted11 90", "slotstarted12 90")
         Dim form = Open()
@@ -131,7 +131,7 @@ Public Class TelemetryTests
     End Sub
 
     <Fact>
-    Sub J7_GaugeDigitsSignsAndTemperatures()
+    Sub GaugeDigitsSignsAndTemperatures()
         Settings("RPMSCALE", "11000", "SCALE", "100", "SCALE2", "100")
         Dim race = Game("slotstarted6 800", "slotstarted7 900", "slotstarted14 50", "slotstarted11 95", "slotstarted12 105")
         Dim form = Open()
